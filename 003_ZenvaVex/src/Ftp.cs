@@ -1,0 +1,10 @@
+namespace ZenvaVex
+{
+    /// <summary>
+    /// FTP処理
+    /// </summary>
+    /// <remarks></remarks>
+    internal class Ftp
+    {
+    }
+}

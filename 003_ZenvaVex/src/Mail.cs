@@ -1,0 +1,7 @@
+namespace ZenvaVex
+{
+    internal class Mail
+    {
+    }
+
+}
