@@ -99,8 +99,9 @@ namespace ZenvaVex
                         lngLoop -= 1;
                     }
                 }
+                strResult += strEntryText;
             }
-            return strResult + strEntryText;
+            return strResult;
         }
 
         /// <summary>

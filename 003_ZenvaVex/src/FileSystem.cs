@@ -35,7 +35,7 @@ namespace ZenvaVex
             string strFolderSearchPatern;
 
             strFolderName = Path.GetDirectoryName(strFolderPatern);
-            strFolderSearchPatern = strFolderPatern.Replace((strFolderName + "\\"), "");
+            strFolderSearchPatern = strFolderPatern.Replace((strFolderName + Path.DirectorySeparatorChar), "");
             objSearchOption = SearchOption.TopDirectoryOnly;
             if (blnSubDirectory) {
                 objSearchOption = SearchOption.AllDirectories;
@@ -69,7 +69,7 @@ namespace ZenvaVex
             string[] aryFileName = null;
             string strFileSearchPatern;
             strFolderName = Path.GetDirectoryName(strFilePatern);
-            strFileSearchPatern = strFilePatern.Replace((strFolderName + "\\"), "");
+            strFileSearchPatern = strFilePatern.Replace((strFolderName + Path.DirectorySeparatorChar), "");
             objSearchOption = SearchOption.TopDirectoryOnly;
             if (blnSubDirectory) {
                 objSearchOption = SearchOption.AllDirectories;
