@@ -35,8 +35,11 @@ Public Class ProgramTests
         End Using
     End Sub
 
-    Private Shared Function CancelAccount() As Action(Of Form)
-        Return Sub(objForm) DirectCast(objForm, frmMailInfo).cmdCancel.PerformClick()
+    ''' <summary>The answers for a typed sender without an account: its dialog is cancelled.</summary>
+    Private Shared Function RejectedSender() As Action(Of Form)()
+        Return {Dialogs.Reply("nobody@localhost"), Dialogs.Press(DialogResult.OK),
+                Sub(objForm) DirectCast(objForm, frmMailInfo).cmdCancel.PerformClick(), Dialogs.Press(DialogResult.No),
+                Dialogs.Press(DialogResult.OK), Dialogs.Press(DialogResult.OK)}
     End Function
 
     Public Sub Dispose() Implements IDisposable.Dispose
@@ -69,8 +72,7 @@ Public Class ProgramTests
     <Fact>
     Public Sub P2_ASenderWithoutAnAccountClosesTheProgram()
         Store("ReceiveMailAddress", Address)
-        Start(Dialogs.Reply("nobody@localhost"), Dialogs.Press(DialogResult.OK), CancelAccount(), Dialogs.Press(DialogResult.No),
-              Dialogs.Press(DialogResult.OK), Dialogs.Press(DialogResult.OK))
+        Start(RejectedSender())
         Assert.Null(mfnc_strStored("SendMailAddress"))
         Assert.True(m_frmMain.IsDisposed)
     End Sub
@@ -132,8 +134,7 @@ Public Class ProgramTests
         Store("SendMailAddress", Address)
         Store("ReceiveMailAddress", Address)
         Start()
-        Using New Dialogs(Dialogs.Reply("nobody@localhost"), Dialogs.Press(DialogResult.OK), CancelAccount(), Dialogs.Press(DialogResult.No),
-                          Dialogs.Press(DialogResult.OK), Dialogs.Press(DialogResult.OK))
+        Using New Dialogs(RejectedSender())
             m_frmMain.不具合連絡元のメールアドレス変更SToolStripMenuItem.PerformClick()
         End Using
         Assert.Equal(Address, mfnc_strStored("SendMailAddress"))

@@ -11,11 +11,16 @@ Public Class frmMailInfoTests
         Return m_objRegistry.gfnc_strRegistry("MailInfo\" & Address, strName, False)
     End Function
 
-    <Fact>
-    Public Sub P8_EntryStoresEveryFieldAndReopeningShowsThem()
-        Using New Dialogs(FillIn(True, True), Dialogs.Press(DialogResult.No))
+    ''' <summary>Opens the dialog for the account as the program does, answering it.</summary>
+    Private Shared Sub Open(ParamArray answers() As Action(Of Form))
+        Using New Dialogs(answers)
             Dim frm As New frmMailInfo(Address)
         End Using
+    End Sub
+
+    <Fact>
+    Public Sub P8_EntryStoresEveryFieldAndReopeningShowsThem()
+        Open(FillIn(True, True), Dialogs.Press(DialogResult.No))
         Assert.Equal("Tester", mfnc_strStored("MailName"))
         Assert.Equal(Address, mfnc_strStored("MailAddress"))
         Assert.Equal("110", mfnc_strStored("Pop3Port"))
@@ -26,22 +31,18 @@ Public Class frmMailInfoTests
         Assert.Equal(Password, m_objCipher.mfnc_strDecrypt(mfnc_strStored("SmtpPassword")))
 
         Dim strShown As String = ""
-        Using New Dialogs(Sub(objForm)
-                              Dim frm As frmMailInfo = objForm
-                              strShown = String.Join(",", frm.txtPop3Server.Text, frm.txtPop3Password.Text, frm.txtSmtpPort.Text, frm.chkAuthenticate.Checked, frm.optSame.Checked)
-                              frm.cmdCancel.PerformClick()
-                          End Sub, Dialogs.Press(DialogResult.No))
-            Dim frm As New frmMailInfo(Address)
-        End Using
+        Open(Sub(objForm)
+                 Dim frm As frmMailInfo = objForm
+                 strShown = String.Join(",", frm.txtPop3Server.Text, frm.txtPop3Password.Text, frm.txtSmtpPort.Text, frm.chkAuthenticate.Checked, frm.optSame.Checked)
+                 frm.cmdCancel.PerformClick()
+             End Sub, Dialogs.Press(DialogResult.No))
         Assert.Equal("localhost," & Password & ",587,True,True", strShown)
     End Sub
 
     <Fact>
     Public Sub P8_WithoutAuthTheSmtpAccountIsClearedAndThePortIs25()
         Register(blnAuthenticate:=True, strSmtpPassword:="secret")
-        Using New Dialogs(FillIn(False, True), Dialogs.Press(DialogResult.No))
-            Dim frm As New frmMailInfo(Address)
-        End Using
+        Open(FillIn(False, True), Dialogs.Press(DialogResult.No))
         Assert.Equal("False", mfnc_strStored("Authenticate"))
         Assert.Equal("25", mfnc_strStored("SmtpPort"))
         Assert.Equal("", mfnc_strStored("SmtpUserID"))
@@ -50,9 +51,7 @@ Public Class frmMailInfoTests
 
     <Fact>
     Public Sub P8_CancelStoresNothing()
-        Using New Dialogs(FillIn(True, False), Dialogs.Press(DialogResult.No))
-            Dim frm As New frmMailInfo(Address)
-        End Using
+        Open(FillIn(True, False), Dialogs.Press(DialogResult.No))
         Assert.Null(mfnc_strStored("MailAddress"))
     End Sub
 
