@@ -152,6 +152,7 @@ Public Class frmMain
             MsgBox(f_viewMsgBox, MsgBoxStyle.Information, "不具合連絡プログラム")
 
             Dim frm As New frmMailInfo(strAns)
+            frm.Dispose()
 
             '-----------------------------------------------------------------------
             'メールアドレスが有効か確認
@@ -214,6 +215,14 @@ Public Class frmMain
     ''' </summary>
     Private Sub 終了QToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs) Handles 終了QToolStripMenuItem.Click
         MyBase.Close()
+
+    End Sub
+
+    ''' <summary>
+    ''' This hides the tray icon whenever the form closes, so that none is left in the tray.
+    ''' </summary>
+    Private Sub frmMain_FormClosed(sender As System.Object, e As System.Windows.Forms.FormClosedEventArgs) Handles MyBase.FormClosed
+        NotifyIcon1.Visible = False
 
     End Sub
 End Class

@@ -172,5 +172,6 @@ Public Class ProgramTests
 
         m_frmMain.終了QToolStripMenuItem.PerformClick()
         Assert.True(m_frmMain.IsDisposed)
+        Assert.False(m_frmMain.NotifyIcon1.Visible)
     End Sub
 End Class
