@@ -161,13 +161,25 @@ Public Class ProgramTests
     Public Sub P7_OkMinimisesTheWindowAndQuitClosesTheProgram()
         Store("SendMailAddress", Address)
         Store("ReceiveMailAddress", Address)
-        Start()
-        m_frmMain.WindowState = FormWindowState.Normal
+        ' Mono sends WindowState to the X window only once Shown is raised, so the test waits for it.
+        Dim Pump = Sub(blnDone As Func(Of Boolean))
+                       For intWait As Integer = 1 To 100
+                           If blnDone() Then Exit For
+                           Application.DoEvents()
+                           Threading.Thread.Sleep(100)
+                       Next
+                   End Sub
+        Dim blnShown As Boolean = False
+        Using New Dialogs()
+            m_frmMain = New frmMain With {.WindowState = FormWindowState.Normal}
+            AddHandler m_frmMain.Shown, Sub() blnShown = True
+            m_frmMain.Show()
+        End Using
+        Pump(Function() blnShown)
+        Assert.Equal(FormWindowState.Normal, m_frmMain.WindowState)
+
         m_frmMain.Button1.PerformClick()
-        For intWait As Integer = 1 To 20
-            Application.DoEvents()
-            Threading.Thread.Sleep(100)
-        Next
+        Pump(Function() m_frmMain.WindowState = FormWindowState.Minimized)
         Assert.Equal(FormWindowState.Minimized, m_frmMain.WindowState)
 
         m_frmMain.終了QToolStripMenuItem.PerformClick()
