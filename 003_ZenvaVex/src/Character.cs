@@ -124,7 +124,7 @@ namespace ZenvaVex
         {
             string strWork = "";
 
-            if (strSource.Length > 0)
+            if (strSource.Length > 0 && Start <= this.LenB(strSource))
             {
                 if (Length == 0 || Length > (this.LenB(strSource) - Start + 1))
                 {

@@ -177,7 +177,7 @@ namespace ZenvaVex
         private System.Data.DataTable mfnc_objDataTableFileList() {
             System.Data.DataTable objTable = new System.Data.DataTable();
             objTable.Columns.Add("FileName", typeof(string));
-            objTable.Columns.Add("FileSize", typeof(int));
+            objTable.Columns.Add("FileSize", typeof(long));
             objTable.Columns.Add("CreationTime", typeof(System.DateTime));
             objTable.Columns.Add("LastWriteTime", typeof(System.DateTime));
             return objTable;

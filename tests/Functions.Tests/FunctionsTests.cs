@@ -21,6 +21,7 @@ namespace ZenvaVex.Tests
             Assert.Equal(9, objCharacter.LenB("あいうabc"));
             Assert.Equal("あい", objCharacter.LeftB("あいうabc", 4));
             Assert.Equal("いう", objCharacter.MidB("あいうabc", 3, 4));
+            Assert.Equal("", objCharacter.MidB("あいうabc", 20, 2));
             Assert.Equal("うabc", objCharacter.RightB("あいうabc", 5));
             Assert.Equal("ababab", objCharacter.Repeat("ab", 3));
         }
@@ -52,8 +53,13 @@ namespace ZenvaVex.Tests
             var objTable = objFileSystem.gfnc_objFileList(strPattern);
             Assert.Equal(new[] { "FileName", "FileSize", "CreationTime", "LastWriteTime" },
                          objTable.Columns.Cast<System.Data.DataColumn>().Select(c => c.ColumnName));
-            Assert.Equal(5, objTable.Rows[0]["FileSize"]);
+            Assert.Equal(5L, objTable.Rows[0]["FileSize"]);
             Assert.True(objFileSystem.gfnc_blnExistFolder(strFolder));
+
+            var strBig = Path.Combine(NewFolder(), "big.bin");
+            using (var objStream = File.Create(strBig)) objStream.SetLength(3L << 30);
+            Assert.Equal(3L << 30, objFileSystem.gfnc_objFileList(strBig).Rows[0]["FileSize"]);
+            File.Delete(strBig);
         }
 
         [Fact]
