@@ -518,16 +518,17 @@ Public Class SystemMailer
                 End If
 
                 ' SMTP接続
-                If objedtSMTP.Connect Then
-                    ' The result reflects only whether Connect succeeded; it is set before
-                    ' SendMail runs.
-                    gfnc_blnSendMail = True
-                End If
-
-                ' SMTPに設定した宛先にメールを送信
-                objedtSMTP.SendMail(objMailWriter)
-                ' SMTPから切断
-                objedtSMTP.Close()
+                Try
+                    If objedtSMTP.Connect Then
+                        ' SMTPに設定した宛先にメールを送信
+                        objedtSMTP.SendMail(objMailWriter)
+                        ' The result is True only once SendMail has returned.
+                        gfnc_blnSendMail = True
+                    End If
+                Finally
+                    ' SMTPから切断
+                    objedtSMTP.Close()
+                End Try
             Catch excp As Exception
                 ' Unlike the other operations, an exception here ends the call without a message
                 ' box.

@@ -7,7 +7,7 @@ Public Class frmMailInfo
     Private m_objCipher As New ZenvaVex.cngCipher.clsCipher
     ''' <summary>
     ''' While True, txtMailAddress_Validating does nothing, so filling the fields from code never
-    ''' asks the user to reload.
+    ''' asks the user to reload, and the check box and option handlers leave the loaded values.
     ''' </summary>
     Private m_blnWakeup As Boolean = False
     Dim m_objSystemMailer As SystemMailer
@@ -158,8 +158,8 @@ Public Class frmMailInfo
             blnAuthenticate = False
         End Try
         ' Setting Checked raises chkAuthenticate_CheckedChanged only if the state changes from the
-        ' current one (the designer starts it checked). When it does, the handler overwrites the
-        ' SMTP port just loaded with 25 or 587.
+        ' current one (the designer starts it checked). With m_blnWakeup set, the handler keeps the
+        ' SMTP port just loaded.
         chkAuthenticate.Checked = blnAuthenticate
 
         Try
@@ -194,8 +194,8 @@ Public Class frmMailInfo
             m_objRegistry.gfnc_blnSetRegistry(strRegistryParent, "Authenticate", "True", False)
             If optSame.Checked Then
                 m_objRegistry.gfnc_blnSetRegistry(strRegistryParent, "Same", "True", False)
-                m_objRegistry.gfnc_blnSetRegistry(strRegistryParent, "SmtpUserID", txtSmtpUserID.Text.Trim, False)
-                strTemp = m_objCipher.mfnc_strEncrypt(txtSmtpPassword.Text.Trim)
+                m_objRegistry.gfnc_blnSetRegistry(strRegistryParent, "SmtpUserID", txtPop3UserID.Text.Trim, False)
+                strTemp = m_objCipher.mfnc_strEncrypt(txtPop3Password.Text.Trim)
                 m_objRegistry.gfnc_blnSetRegistry(strRegistryParent, "SmtpPassword", strTemp, False)
             Else
                 m_objRegistry.gfnc_blnSetRegistry(strRegistryParent, "Same", "False", False)
@@ -219,6 +219,9 @@ Public Class frmMailInfo
         Dim blnAuthenticate As Boolean = chkAuthenticate.Checked
         optSame.Enabled = blnAuthenticate
         optDiffer.Enabled = blnAuthenticate
+        ' While the fields are filled from the registry, the port just loaded stays and msub_setValue
+        ' picks the option itself.
+        If m_blnWakeup Then Exit Sub
 
         ' Any port typed by the user is replaced: 587 with authentication, 25 without.
         Try
@@ -246,6 +249,8 @@ Public Class frmMailInfo
         txtSmtpUserID.Enabled = blnEnabled
         lblSmtpPassword.Enabled = blnEnabled
         txtSmtpPassword.Enabled = blnEnabled
+        ' While the fields are filled from the registry, the SMTP user and password just loaded stay.
+        If m_blnWakeup Then Exit Sub
         If blnEnabled = True Then
             ' Choosing separate credentials discards whatever the boxes held.
             txtSmtpUserID.Text = ""
@@ -280,7 +285,9 @@ Public Class frmMailInfo
                 ' The question is asked for every non-empty address, whether or not settings for
                 ' it are stored.
                 If MsgBox(strMessage, MsgBoxStyle.Question Or MsgBoxStyle.YesNo, My.Application.Info.Title) = MsgBoxResult.Yes Then
+                    m_blnWakeup = True
                     Call msub_setValue()
+                    m_blnWakeup = False
                 End If
             End If
         End If

@@ -88,17 +88,20 @@ Public Module TestAccount
         Save("SmtpPassword", objCipher.mfnc_strEncrypt(strSmtpPassword))
     End Sub
 
-    ''' <summary>Fills frmMailInfo's fields for the account, then presses Entry or Cancel.</summary>
+    ''' <summary>
+    ''' Picks the auth check box and the same-account option, then fills frmMailInfo's fields for the
+    ''' account and presses Entry or Cancel.
+    ''' </summary>
     Public Function FillIn(blnAuthenticate As Boolean, blnEntry As Boolean) As Action(Of Form)
         Return Sub(objForm)
                    Dim frm As frmMailInfo = objForm
+                   frm.chkAuthenticate.Checked = blnAuthenticate
+                   frm.optSame.Checked = True
                    frm.txtMailName.Text = "Tester"
                    frm.txtPop3Server.Text = "localhost"
                    frm.txtPop3UserID.Text = "bugtest"
                    frm.txtPop3Password.Text = Password
                    frm.txtSmtpServer.Text = "localhost"
-                   frm.chkAuthenticate.Checked = blnAuthenticate
-                   frm.optSame.Checked = True
                    If blnEntry Then frm.cmdEntry.PerformClick() Else frm.cmdCancel.PerformClick()
                End Sub
     End Function

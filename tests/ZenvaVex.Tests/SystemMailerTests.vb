@@ -50,9 +50,14 @@ Public Class SystemMailerTests
     End Sub
 
     <Fact>
-    Public Sub M2_AWrongSmtpPasswordSendsNothing()
+    Public Sub M2_AWrongSmtpPasswordOrARefusedMailIsReportedAsNotSent()
         Register(blnAuthenticate:=True, strSmtpPassword:="wrong")
         Assert.False(mfnc_clsSelect().gfnc_blnSendMail(Address, "auth", "never sent"))
+
+        ' Without AUTH, the submission port takes the connection but refuses the mail.
+        Register()
+        Call New edtRegistryD().gfnc_blnSetRegistry("MailInfo\" & Address, "SmtpPort", "587", False)
+        Assert.False(mfnc_clsSelect().gfnc_blnSendMail(Address, "no auth", "never sent"))
     End Sub
 
     <Fact>

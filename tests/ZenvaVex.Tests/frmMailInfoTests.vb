@@ -47,6 +47,28 @@ Public Class frmMailInfoTests
         Assert.Equal("25", mfnc_strStored("SmtpPort"))
         Assert.Equal("", mfnc_strStored("SmtpUserID"))
         Assert.Equal("", mfnc_strStored("SmtpPassword"))
+
+        m_objRegistry.gfnc_blnSetRegistry("MailInfo\" & Address, "SmtpPort", "465", False)
+        Dim strPort As String = ""
+        Open(Sub(objForm)
+                 strPort = DirectCast(objForm, frmMailInfo).txtSmtpPort.Text
+                 objForm.Close()
+             End Sub, Dialogs.Press(DialogResult.No))
+        Assert.Equal("465", strPort)
+    End Sub
+
+    <Fact>
+    Public Sub P8_ReloadingAnAccountWithItsOwnSmtpUserShowsIt()
+        Register(blnAuthenticate:=True, strSmtpPassword:="secret")
+        Dim strShown As String = ""
+        Open(Sub(objForm)
+                 Dim frm As frmMailInfo = objForm
+                 frm.optSame.Checked = True
+                 frm.ValidateChildren()
+                 strShown = String.Join(",", frm.txtSmtpUserID.Text, frm.txtSmtpPassword.Text, frm.optDiffer.Checked)
+                 frm.cmdCancel.PerformClick()
+             End Sub, Dialogs.Press(DialogResult.Yes), Dialogs.Press(DialogResult.No))
+        Assert.Equal("bugtest,secret,True", strShown)
     End Sub
 
     <Fact>
