@@ -30,7 +30,7 @@ Partial Class frmMain
         Me.NotifyIcon1 = New System.Windows.Forms.NotifyIcon(Me.components)
         Me.ContextMenuStrip1 = New System.Windows.Forms.ContextMenuStrip(Me.components)
         Me.不具合連絡元のメールアドレス変更SToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
-        Me.不具合連絡元のメールアドレスRToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.不具合連絡先のメールアドレス変更RToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.ToolStripMenuItem1 = New System.Windows.Forms.ToolStripSeparator()
         Me.終了QToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.ContextMenuStrip1.SuspendLayout()
@@ -76,7 +76,7 @@ Partial Class frmMain
         '
         'ContextMenuStrip1
         '
-        Me.ContextMenuStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.不具合連絡元のメールアドレス変更SToolStripMenuItem, Me.不具合連絡元のメールアドレスRToolStripMenuItem, Me.ToolStripMenuItem1, Me.終了QToolStripMenuItem})
+        Me.ContextMenuStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.不具合連絡元のメールアドレス変更SToolStripMenuItem, Me.不具合連絡先のメールアドレス変更RToolStripMenuItem, Me.ToolStripMenuItem1, Me.終了QToolStripMenuItem})
         Me.ContextMenuStrip1.Name = "ContextMenuStrip1"
         Me.ContextMenuStrip1.Size = New System.Drawing.Size(257, 98)
         '
@@ -86,11 +86,11 @@ Partial Class frmMain
         Me.不具合連絡元のメールアドレス変更SToolStripMenuItem.Size = New System.Drawing.Size(256, 22)
         Me.不具合連絡元のメールアドレス変更SToolStripMenuItem.Text = "不具合連絡元のメールアドレス変更(&S)"
         '
-        '不具合連絡元のメールアドレスRToolStripMenuItem
+        '不具合連絡先のメールアドレス変更RToolStripMenuItem
         '
-        Me.不具合連絡元のメールアドレスRToolStripMenuItem.Name = "不具合連絡元のメールアドレスRToolStripMenuItem"
-        Me.不具合連絡元のメールアドレスRToolStripMenuItem.Size = New System.Drawing.Size(256, 22)
-        Me.不具合連絡元のメールアドレスRToolStripMenuItem.Text = "不具合連絡先のメールアドレス変更(&R)"
+        Me.不具合連絡先のメールアドレス変更RToolStripMenuItem.Name = "不具合連絡先のメールアドレス変更RToolStripMenuItem"
+        Me.不具合連絡先のメールアドレス変更RToolStripMenuItem.Size = New System.Drawing.Size(256, 22)
+        Me.不具合連絡先のメールアドレス変更RToolStripMenuItem.Text = "不具合連絡先のメールアドレス変更(&R)"
         '
         'ToolStripMenuItem1
         '
@@ -128,7 +128,7 @@ Partial Class frmMain
     Friend WithEvents NotifyIcon1 As System.Windows.Forms.NotifyIcon
     Friend WithEvents ContextMenuStrip1 As System.Windows.Forms.ContextMenuStrip
     Friend WithEvents 不具合連絡元のメールアドレス変更SToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents 不具合連絡元のメールアドレスRToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents 不具合連絡先のメールアドレス変更RToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ToolStripMenuItem1 As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents 終了QToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
 

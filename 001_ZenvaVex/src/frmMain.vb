@@ -13,7 +13,7 @@ Public Class frmMain
         Dim clsFileSystem As New FileSystem()
         ' Exit Sub after Close stops the load code so that no address prompts appear after closing
         ' has been requested.
-        If clsFileSystem.gfnc_blnExistFolder("C:\ZenvaVex\Work") = False Then
+        If clsFileSystem.gfnc_blnExistFolder(fcst_strWorkDirectory) = False Then
             MyBase.Close()
             Exit Sub
         End If
@@ -33,7 +33,7 @@ Public Class frmMain
         If strAns Is Nothing OrElse strAns.Trim.Length = 0 Then
             f_viewMsgBox += "不具合連絡元のメールアドレスが登録されていません" & vbCrLf
             f_viewMsgBox += "登録してください"
-            strAns = InputBox(f_viewMsgBox, "不具合連絡プログラム")
+            strAns = InputBox(f_viewMsgBox, fcst_strProgramName)
 
             If strAns Is Nothing OrElse strAns.Trim.Length > 0 Then
                 '-----------------------------------------------------------------------
@@ -41,7 +41,7 @@ Public Class frmMain
                 '-----------------------------------------------------------------------
                 f_viewMsgBox = ""
                 f_viewMsgBox += "指定していただいたメールアドレスの詳細情報を登録してください"
-                MsgBox(f_viewMsgBox, MsgBoxStyle.Information, "不具合連絡プログラム")
+                MsgBox(f_viewMsgBox, MsgBoxStyle.Information, fcst_strProgramName)
 
                 Dim frm As New frmMailInfo(strAns)
 
@@ -59,7 +59,7 @@ Public Class frmMain
                     f_viewMsgBox = ""
                     f_viewMsgBox += "登録内容に不備があります。" & vbCrLf
                     f_viewMsgBox += "プログラムを終了します。"
-                    MsgBox(f_viewMsgBox, MsgBoxStyle.Critical, "不具合連絡プログラム")
+                    MsgBox(f_viewMsgBox, MsgBoxStyle.Critical, fcst_strProgramName)
 
                     MyBase.Close()
                     Exit Sub
@@ -69,7 +69,7 @@ Public Class frmMain
                 f_viewMsgBox = ""
                 f_viewMsgBox += "登録内容に不備があります。" & vbCrLf
                 f_viewMsgBox += "プログラムを終了します。"
-                MsgBox(f_viewMsgBox, MsgBoxStyle.Critical, "不具合連絡プログラム")
+                MsgBox(f_viewMsgBox, MsgBoxStyle.Critical, fcst_strProgramName)
 
                 MyBase.Close()
                 Exit Sub
@@ -90,7 +90,7 @@ Public Class frmMain
             f_viewMsgBox = ""
             f_viewMsgBox += "不具合連絡先のメールアドレスが登録されていません" & vbCrLf
             f_viewMsgBox += "登録してください"
-            strAns = InputBox(f_viewMsgBox, "不具合連絡プログラム")
+            strAns = InputBox(f_viewMsgBox, fcst_strProgramName)
 
             If strAns Is Nothing OrElse strAns.Trim.Length > 0 Then
                 f_strReceiveMailAddress = strAns
@@ -100,7 +100,7 @@ Public Class frmMain
                 f_viewMsgBox += "登録内容に不備があります。" & vbCrLf
                 f_viewMsgBox += "プログラムを終了します。"
 
-                MsgBox(f_viewMsgBox, MsgBoxStyle.Critical, "不具合連絡プログラム")
+                MsgBox(f_viewMsgBox, MsgBoxStyle.Critical, fcst_strProgramName)
                 MyBase.Close()
             End If
         Else
@@ -141,7 +141,7 @@ Public Class frmMain
 
         f_viewMsgBox = ""
         f_viewMsgBox += "不具合連絡元のメールアドレスを登録してください"
-        strAns = InputBox(f_viewMsgBox, "不具合連絡プログラム")
+        strAns = InputBox(f_viewMsgBox, fcst_strProgramName)
 
         If strAns Is Nothing OrElse strAns.Trim.Length > 0 Then
             '-----------------------------------------------------------------------
@@ -149,7 +149,7 @@ Public Class frmMain
             '-----------------------------------------------------------------------
             f_viewMsgBox = ""
             f_viewMsgBox += "指定していただいたメールアドレスの詳細情報を登録してください"
-            MsgBox(f_viewMsgBox, MsgBoxStyle.Information, "不具合連絡プログラム")
+            MsgBox(f_viewMsgBox, MsgBoxStyle.Information, fcst_strProgramName)
 
             Dim frm As New frmMailInfo(strAns)
             frm.Dispose()
@@ -167,14 +167,14 @@ Public Class frmMain
                 f_viewMsgBox = ""
                 f_viewMsgBox += "登録内容に不備があります。" & vbCrLf
                 f_viewMsgBox += "変更を中止します。"
-                MsgBox(f_viewMsgBox, MsgBoxStyle.Critical, "不具合連絡プログラム")
+                MsgBox(f_viewMsgBox, MsgBoxStyle.Critical, fcst_strProgramName)
             End If
 
         Else
             f_viewMsgBox = ""
             f_viewMsgBox += "登録内容に不備があります。" & vbCrLf
             f_viewMsgBox += "変更を中止します。"
-            MsgBox(f_viewMsgBox, MsgBoxStyle.Critical, "不具合連絡プログラム")
+            MsgBox(f_viewMsgBox, MsgBoxStyle.Critical, fcst_strProgramName)
         End If
 
 
@@ -184,7 +184,7 @@ Public Class frmMain
     ''' This changes the recipient address, which is stored without a mail check. A rejected entry
     ''' closes this form.
     ''' </summary>
-    Private Sub 不具合連絡元のメールアドレスRToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs) Handles 不具合連絡元のメールアドレスRToolStripMenuItem.Click
+    Private Sub 不具合連絡先のメールアドレス変更RToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs) Handles 不具合連絡先のメールアドレス変更RToolStripMenuItem.Click
         '-----------------------------------------------------------------------
         '不具合連絡先のメールアドレス
         '-----------------------------------------------------------------------
@@ -194,7 +194,7 @@ Public Class frmMain
 
         f_viewMsgBox = ""
         f_viewMsgBox += "不具合連絡先のメールアドレスを登録してください"
-        strAns = InputBox(f_viewMsgBox, "不具合連絡プログラム")
+        strAns = InputBox(f_viewMsgBox, fcst_strProgramName)
 
         If strAns Is Nothing OrElse strAns.Trim.Length > 0 Then
             f_strReceiveMailAddress = strAns
@@ -204,7 +204,7 @@ Public Class frmMain
             f_viewMsgBox += "登録内容に不備があります。" & vbCrLf
             f_viewMsgBox += "プログラムを終了します。"
 
-            MsgBox(f_viewMsgBox, MsgBoxStyle.Critical, "不具合連絡プログラム")
+            MsgBox(f_viewMsgBox, MsgBoxStyle.Critical, fcst_strProgramName)
             MyBase.Close()
         End If
 

@@ -147,12 +147,12 @@ Public Class ProgramTests
         Store("ReceiveMailAddress", Address)
         Start()
         Using New Dialogs(Dialogs.Reply("boss@localhost"))
-            m_frmMain.不具合連絡元のメールアドレスRToolStripMenuItem.PerformClick()
+            m_frmMain.不具合連絡先のメールアドレス変更RToolStripMenuItem.PerformClick()
         End Using
         Assert.Equal("boss@localhost", mfnc_strStored("ReceiveMailAddress"))
 
         Using New Dialogs(Dialogs.Reply(""), Dialogs.Press(DialogResult.OK))
-            m_frmMain.不具合連絡元のメールアドレスRToolStripMenuItem.PerformClick()
+            m_frmMain.不具合連絡先のメールアドレス変更RToolStripMenuItem.PerformClick()
         End Using
         Assert.True(m_frmMain.IsDisposed)
     End Sub
