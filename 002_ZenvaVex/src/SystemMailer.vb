@@ -353,7 +353,7 @@ Public Class SystemMailer
         mfnc_blnGetMail = False                                     '戻り値を初期化
         Dim strDefaultMailAddress As String = m_objRegistry.gfnc_strRegistry( _
                                             "MailInfo\" & m_strMailAddress, "MailAddress", False)
-        Dim arrayMailTitle() As String
+        Dim arrayMailAddress() As String
         Try
             m_objMail = MailData
             If m_objMail.ReadHeader Then
@@ -362,30 +362,29 @@ Public Class SystemMailer
                 If strKeyWord = "" OrElse InStr(strMailTitle, strKeyWord) > 0 Then
                     Dim strMailAddress As String = ""
                     Dim strMailBody As String = ""
-                    Dim strToAddress As String = ""
+                    Dim strReceiveDateTime As String = ""
                     Dim blnTextExsit As Boolean
                     Dim objDateTime As Date
 
                     ' Angle brackets are removed and then only the last space-separated word is
                     ' kept, e.g. "Name <x>" becomes "Name x" and then "x".
                     strMailAddress = objReader.HeaderCollection("From").Replace("<", "").Replace(">", "")
-                    ' Despite its name, this holds the formatted receive date; it stays empty when
-                    ' the body can't be read.
-                    strToAddress = ""
+                    ' The formatted receive date stays empty when the body can't be read.
+                    strReceiveDateTime = ""
 
-                    arrayMailTitle = strMailAddress.Split(" "c)
-                    strMailAddress = arrayMailTitle(arrayMailTitle.Length - 1)
+                    arrayMailAddress = strMailAddress.Split(" "c)
+                    strMailAddress = arrayMailAddress(arrayMailAddress.Length - 1)
 
                     blnTextExsit = MailData.ReadBody()
                     If blnTextExsit Then
-                        Dim m_BodyReader As New MailReader(MailData.DataStream, False)
-                        objDateTime = (New TKMP.Reader.Header.DateTime(m_BodyReader)).Value
-                        strToAddress = objDateTime.ToString("yyyy/MM/dd HH:mm:ss")
-                        strMailBody = m_BodyReader.MainText
+                        Dim objBodyReader As New MailReader(MailData.DataStream, False)
+                        objDateTime = (New TKMP.Reader.Header.DateTime(objBodyReader)).Value
+                        strReceiveDateTime = objDateTime.ToString("yyyy/MM/dd HH:mm:ss")
+                        strMailBody = objBodyReader.MainText
                     End If
                     ' The values must follow the column order of mfnc_objDataTable:
                     ' ReceiveDateTime, MailAddress, Title, Body.
-                    m_objDataTable.Rows.Add(New Object() {strToAddress, strMailAddress, strMailTitle, strMailBody})
+                    m_objDataTable.Rows.Add(New Object() {strReceiveDateTime, strMailAddress, strMailTitle, strMailBody})
                     If blnDelete = True Then
                         ' A message is deleted only when it matched and only after its row has
                         ' been added.
