@@ -18,9 +18,7 @@ namespace ZenvaVex
         /// <remarks></remarks>
         public int LenB(string strSource)
         {
-            int functionReturnValue = 0;
-            functionReturnValue = System.Text.Encoding.GetEncoding("Shift_JIS").GetByteCount(strSource);
-            return functionReturnValue;
+            return System.Text.Encoding.GetEncoding("Shift_JIS").GetByteCount(strSource);
         }
 
         /// <summary>
@@ -32,10 +30,7 @@ namespace ZenvaVex
         /// <remarks>スペースの可否などにも対応</remarks>
         public string LeftB(string strSource, int Length)
         {
-            string functionReturnValue = "";
-
-            functionReturnValue = this.mfnc_strMidB(strSource, 1, Length);
-            return functionReturnValue;
+            return this.mfnc_strMidB(strSource, 1, Length);
         }
         /// <summary>
         /// 文字列の指定位置からバイト数で切り取る関数
@@ -47,12 +42,9 @@ namespace ZenvaVex
         /// <remarks>スペースの可否などにも対応</remarks>
         public string MidB(string strSource, int Start, int Length = 0)
         {
-            int intChrLen;
             int lngStart;
-            string MidB = "";
 
             lngStart = Start;
-            intChrLen = Length;
 
             //直前の文字が2バイトだった場合
             if ((lngStart > 1))
@@ -72,9 +64,7 @@ namespace ZenvaVex
                     }
                 }
             }
-            MidB = this.mfnc_strMidB(strSource, lngStart, Length);
-
-            return MidB;
+            return this.mfnc_strMidB(strSource, lngStart, Length);
         }
 
         /// <summary>
@@ -132,7 +122,7 @@ namespace ZenvaVex
                 }
                 byte[] b;
                 System.Text.Encoding enc = System.Text.Encoding.GetEncoding("Shift-JIS");
-                b = (byte[])Array.CreateInstance(typeof(byte), Length);
+                b = new byte[Length];
                 Array.Copy(enc.GetBytes(strSource), Start - 1, b, 0, Length);
                 strWork = enc.GetString(b);
                 int intLength = System.Text.Encoding.GetEncoding("Shift_JIS").GetByteCount(strWork);

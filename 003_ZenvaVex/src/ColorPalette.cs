@@ -64,8 +64,7 @@ namespace ZenvaVex
         /// <remarks></remarks>
         public string DrawingColorToHtmlColorName(Color objColor)
         {
-            string functionReturnValue = System.Drawing.ColorTranslator.ToHtml(objColor);
-            return functionReturnValue;
+            return System.Drawing.ColorTranslator.ToHtml(objColor);
         }
 
         /// <summary>
@@ -77,8 +76,7 @@ namespace ZenvaVex
         public string HtmlColorNameToHtmlColorCode(string strColorName)
         {
             Color objColor = System.Drawing.ColorTranslator.FromHtml(strColorName);
-            string functionReturnValue = string.Format("#{0:X2}{1:X2}{2:X2}", objColor.R, objColor.G, objColor.B);
-            return functionReturnValue;
+            return string.Format("#{0:X2}{1:X2}{2:X2}", objColor.R, objColor.G, objColor.B);
         }
     }
 }

@@ -131,7 +131,7 @@ namespace ZenvaVex
                     //フォルダーが存在しない場合は作成をうながす
                     strMsg += strFolder + STRNOTEXISTFOLDER;
                     strMsg += STRNOTEXISTFOLDERFOOTER;
-                    if (Interaction.MsgBox(("" + strMsg), MsgBoxStyle.YesNo | MsgBoxStyle.Question, Common.f_strProgramName) == MsgBoxResult.Yes)
+                    if (Interaction.MsgBox(strMsg, MsgBoxStyle.YesNo | MsgBoxStyle.Question, Common.f_strProgramName) == MsgBoxResult.Yes)
                     {
                         try
                         { //作成を試みる
@@ -144,20 +144,20 @@ namespace ZenvaVex
                                 //失敗
                                 strMsg = "";
                                 strMsg = strMsg + strFolder + STRFAILEDCREATEFOLDER;
-                                Interaction.MsgBox(("" + strMsg), MsgBoxStyle.Critical, Common.f_strProgramName);
+                                Interaction.MsgBox(strMsg, MsgBoxStyle.Critical, Common.f_strProgramName);
                             }
                         }
                         catch (Exception)
                         { //エラー
                             strMsg = "";
                             strMsg = strMsg + strFolder + STRFAILEDCREATEFOLDER;
-                            Interaction.MsgBox(("" + strMsg), MsgBoxStyle.Critical, Common.f_strProgramName);
+                            Interaction.MsgBox(strMsg, MsgBoxStyle.Critical, Common.f_strProgramName);
                         }
                     }
                     else {
                         strMsg = "";
                         strMsg = strMsg + strFolder + STRNOTEXISTFOOTER;
-                        Interaction.MsgBox(("" + strMsg), MsgBoxStyle.Exclamation, Common.f_strProgramName);
+                        Interaction.MsgBox(strMsg, MsgBoxStyle.Exclamation, Common.f_strProgramName);
                     }
                 }
 
